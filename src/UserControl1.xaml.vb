@@ -15,7 +15,7 @@ Public Class UserControl1
         ' This must match the CDataClass property spelling "Ultilization", not "Utilization".
         fieldUltilization.Name = "Ultilization"
 
-        Dim dataBinding As New System.Windows.Data.Binding("Ultilization")
+        Dim dataBinding As New System.Windows.Data.Binding("Value")
         dataBinding.Converter = New MyConverter
         dataBinding.RelativeSource = New System.Windows.Data.RelativeSource(System.Windows.Data.RelativeSourceMode.Self)
 
