@@ -78,7 +78,7 @@ Public Class MyConverter
                                     Implements System.Windows.Data.IValueConverter.ConvertBack
 
         ' The colour is display-only, so nothing is written back to the source.
-        Return System.Windows.Data.Binding.DoNothing()
+        Return System.Windows.Data.Binding.DoNothing
 
     End Function
 End Class

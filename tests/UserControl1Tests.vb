@@ -1,5 +1,5 @@
 ''' <summary>
-''' Checks the colouring of the Ultilization cells.
+''' Checks the colouring of the Ultilization cells and the converter behind it.
 ''' </summary>
 Public Class UserControl1Tests
 
@@ -29,6 +29,18 @@ Public Class UserControl1Tests
 
         Assert.Null(objError)
         Assert.Equal(New Object() {Brushes.Green, Brushes.Red, Brushes.Green, Brushes.Red, Brushes.Green}, aryForegrounds)
+
+    End Sub
+
+    <Fact()>
+    Public Sub MyConverterGivesColoursAndWritesNothingBack()
+
+        Dim objConverter As New GridTestForm.MyConverter()
+
+        Assert.Same(Brushes.Red, objConverter.Convert("101", GetType(Brush), Nothing, Nothing))
+        Assert.Same(Brushes.Green, objConverter.Convert("100", GetType(Brush), Nothing, Nothing))
+        Assert.Same(Brushes.Green, objConverter.Convert("many", GetType(Brush), Nothing, Nothing))
+        Assert.Same(System.Windows.Data.Binding.DoNothing, objConverter.ConvertBack(Brushes.Red, GetType(String), Nothing, Nothing))
 
     End Sub
 
