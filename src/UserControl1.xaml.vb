@@ -19,9 +19,8 @@ Public Class UserControl1
         dataBinding.Converter = New MyConverter
         dataBinding.RelativeSource = New System.Windows.Data.RelativeSource(System.Windows.Data.RelativeSourceMode.Self)
 
-        Dim cellValuePresenterStyle As New System.Windows.Style()
         ' The target type limits this style to CellValuePresenter.
-        cellValuePresenterStyle = New System.Windows.Style(GetType(CellValuePresenter))
+        Dim cellValuePresenterStyle As New System.Windows.Style(GetType(CellValuePresenter))
         cellValuePresenterStyle.Setters.Add(New System.Windows.Setter(System.Windows.Controls.Control.ForegroundProperty, dataBinding))
         fieldUltilization.Settings.CellValuePresenterStyle = cellValuePresenterStyle
 
